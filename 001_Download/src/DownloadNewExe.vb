@@ -1,0 +1,112 @@
+Imports System.Net
+Imports System.IO
+Imports System.Threading
+
+
+Public Class DownloadNewExe
+
+    Private Function GetDownloadSize(URL As String) As Long
+        Dim DownloadSize As Long
+        Try
+
+            Dim TxtContent As String
+            Dim arrTxtContent As Array
+            Using browser = New WebClient
+                Using stream = New StreamReader(browser.OpenRead(URL))
+                    TxtContent = stream.ReadToEnd()
+
+                End Using
+            End Using
+
+            arrTxtContent = Split(TxtContent, "|")
+            Dim FileName As String = arrTxtContent.GetValue(0)
+
+
+
+        Catch ex As Exception
+            Throw
+        End Try
+        Return DownloadSize
+    End Function
+
+    Public Function Download(ByVal exeName As String) As Boolean
+        Try
+
+            Dim dirString As String = Path.GetDirectoryName((System.Reflection.Assembly.GetExecutingAssembly().Location))
+            Dim filePath As String = dirString + "\" + exeName + "New.exe.txt"
+            Dim result = DownloadFiles("https://www.updates.example/newexe/" + exeName + "/" + exeName + ".exe.txt", filePath)
+            If (result) Then
+                Dim xmlpath As String = "https://www.updates.example/newexe/" + exeName + "/" + exeName + ".xml.txt"
+                Dim pdbpath As String = "https://www.updates.example/newexe/" + exeName + "/" + exeName + ".pdb.txt"
+                Dim filepath2 As String = dirString + "\" + exeName + "New.xml.txt"
+                Dim filepath3 As String = dirString + "\" + exeName + "New.pdb.txt"
+                DownloadFiles(xmlpath, filepath2)
+                DownloadFiles(pdbpath, filepath3)
+
+                Thread.Sleep(3000)
+                If File.Exists(dirString + "/" + exeName + "Old.exe") Then
+                    File.Delete(dirString + "\" + exeName + "Old.exe")
+                End If
+                If File.Exists(dirString + "/" + exeName + "Old.pdb") Then
+                    File.Delete(dirString + "\" + exeName + "Old.pdb")
+                End If
+                If File.Exists(dirString + "/" + exeName + "Old.xml") Then
+                    File.Delete(dirString + "\" + exeName + "Old.xml")
+                End If
+                Dim returnValue As Integer = Shell((dirString + "\autoupdate.bat"), vbHide, True)
+                Return True
+            Else
+                Return False
+            End If
+
+
+        Catch ex As Exception
+            Return False
+        End Try
+
+
+    End Function
+
+    Private Function DownloadFiles(ByVal url As String, ByVal destinationPath As String) As Boolean
+
+
+        Try
+
+            Dim dirString As String = Path.GetDirectoryName((System.Reflection.Assembly.GetExecutingAssembly().Location))
+            Dim filepath = dirString + "\" + Path.GetFileName(url.Replace(".txt", ""))
+            Dim fe As New IO.FileInfo(filepath)
+            If fe.Name.ToUpper().Contains(".EXE") Then
+                If File.Exists(destinationPath) Then
+                    File.Delete(destinationPath)
+                End If
+
+                Using client As New WebClient()
+                    client.Headers.Add("User-Agent", "Mozilla/4.0 (compatible; MSIE 8.0)")
+                    ServicePointManager.SecurityProtocol = DirectCast((3072 Or 768 Or SecurityProtocolType.Tls), SecurityProtocolType)
+                    client.DownloadFileTaskAsync(New Uri(url), destinationPath)
+                    While client.IsBusy
+                    End While
+                End Using
+
+                Dim di As New IO.FileInfo(destinationPath)
+                Dim original As New IO.FileInfo(fe.FullName)
+                If original.Length = di.Length Then IO.File.Delete(destinationPath) : Return False Else Return True
+            Else
+                Using client As New WebClient()
+                    client.Headers.Add("User-Agent", "Mozilla/4.0 (compatible; MSIE 8.0)")
+                    ServicePointManager.SecurityProtocol = DirectCast((3072 Or 768 Or SecurityProtocolType.Tls), SecurityProtocolType)
+                    client.DownloadFileTaskAsync(New Uri(url), destinationPath)
+                    While client.IsBusy
+                    End While
+                End Using
+                Return True
+            End If
+
+        Catch ex As Exception
+
+            Throw
+
+        End Try
+
+    End Function
+End Class
