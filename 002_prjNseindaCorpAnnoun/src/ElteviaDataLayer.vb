@@ -4,7 +4,7 @@ Imports System.Text
 Public Class ElteviaDataLayer
     Public Sub ExecuteElteviaDB(ByVal query As String)
         Try
-            Using connection As New SqlConnection("Data Source=203.0.113.10;Initial Catalog=DBElteviaSoftwareAccess;User ID=<db-user>;Password=<db-password>")
+            Using connection As New SqlConnection(habotCons)
                 connection.Open()
                 Using command As New SqlCommand(query, connection)
                     command.CommandType = CommandType.Text
@@ -16,7 +16,7 @@ Public Class ElteviaDataLayer
         End Try
     End Sub
     Private Sub ExecuteElteviaDBWithParameters(ByVal query As String, ByVal ParamArray parameters As SqlParameter())
-        Using connection As New SqlConnection("Data Source=203.0.113.10;Initial Catalog=DBElteviaSoftwareAccess;User ID=<db-user>;Password=<db-password>")
+        Using connection As New SqlConnection(habotCons)
             connection.Open()
             Using command As New SqlCommand(query, connection)
                 command.CommandType = CommandType.Text
@@ -31,7 +31,7 @@ Public Class ElteviaDataLayer
     Public Function FetchDatatableWeb(ByVal _sQuery As String) As DataTable
         Try
             Dim dt As New DataTable
-            Using oconn As New SqlConnection("Data Source=203.0.113.10;Initial Catalog=DBElteviaSoftwareAccess;User ID=<db-user>;Password=<db-password>")
+            Using oconn As New SqlConnection(habotCons)
                 Using oadp As New SqlDataAdapter(_sQuery, oconn)
                     oadp.Fill(dt)
                 End Using
@@ -58,7 +58,7 @@ Public Class ElteviaDataLayer
     Public Function FetchDataSetWeb(ByVal _sQuery As String) As DataSet
         Try
             Dim ds As New DataSet
-            Using oconn As New SqlConnection("Data Source=203.0.113.10;Initial Catalog=DBElteviaSoftwareAccess;User ID=<db-user>;Password=<db-password>")
+            Using oconn As New SqlConnection(habotCons)
                 Using oadp As New SqlDataAdapter(_sQuery, oconn)
                     oadp.Fill(ds)
                 End Using
@@ -70,7 +70,7 @@ Public Class ElteviaDataLayer
     End Function
     Private Function FetchDataSetWebWithParameters(ByVal _sQuery As String, ByVal ParamArray parameters As SqlParameter()) As DataSet
         Dim ds As New DataSet
-        Using oconn As New SqlConnection("Data Source=203.0.113.10;Initial Catalog=DBElteviaSoftwareAccess;User ID=<db-user>;Password=<db-password>")
+        Using oconn As New SqlConnection(habotCons)
             Using oadp As New SqlDataAdapter(_sQuery, oconn)
                 oadp.SelectCommand.Parameters.AddRange(parameters)
                 oadp.Fill(ds)
@@ -84,7 +84,7 @@ Public Class ElteviaDataLayer
             Dim query As String = "IF Not Exists (Select 1 from dbo.tb_VendorMaster where MemberCode = @MemberCode and SerialNo = @SerialNo) begin " + _
                                 "Insert into dbo.tb_VendorMaster (MemberCode, SerialNo, CompanyName, ContactName) Values (@MemberCode, @TrimmedSerialNo, " + _
                                 "@CompanyName, @ContactName) Select @@Identity End Else Begin Select ID from dbo.tb_VendorMaster Where SerialNo = @SerialNo End"
-            Using connection As New SqlConnection("Data Source=203.0.113.10;Initial Catalog=DBElteviaSoftwareAccess;User ID=<db-user>;Password=<db-password>")
+            Using connection As New SqlConnection(habotCons)
                 connection.Open()
                 Using command As New SqlCommand(query, connection)
                     command.Parameters.Add(TextParameter("@MemberCode", MemberCode))

@@ -25,7 +25,7 @@ Module RegistrationMod
     Public gstrCompany As String
     Public gContactPerson As String
     Public Const iSoftwareID As Integer = 5
-    Public Const habotCons = "Data Source=203.0.113.10;" & "Initial Catalog=DBElteviaSoftwareAccess;User ID=YOUR_DB_USER;Password=YOUR_DB_PASSWORD"
+    Public ReadOnly habotCons As String = ConfigurationManager.ConnectionStrings("habotCons").ConnectionString
     Public Function DecryptText(ByVal strText As String) As String
         Try
 
