@@ -34,10 +34,11 @@ Public Class DownloadNewExe
 
             Dim dirString As String = Path.GetDirectoryName((System.Reflection.Assembly.GetExecutingAssembly().Location))
             Dim filePath As String = dirString + "\" + exeName + "New.exe.txt"
-            Dim result = DownloadFiles("https://www.updates.example/newexe/" + exeName + "/" + exeName + ".exe.txt", filePath)
+            Dim updateServer As String = ConfigurationManager.AppSettings("UpdateServerUrl")
+            Dim result = DownloadFiles(updateServer + exeName + "/" + exeName + ".exe.txt", filePath)
             If (result) Then
-                Dim xmlpath As String = "https://www.updates.example/newexe/" + exeName + "/" + exeName + ".xml.txt"
-                Dim pdbpath As String = "https://www.updates.example/newexe/" + exeName + "/" + exeName + ".pdb.txt"
+                Dim xmlpath As String = updateServer + exeName + "/" + exeName + ".xml.txt"
+                Dim pdbpath As String = updateServer + exeName + "/" + exeName + ".pdb.txt"
                 Dim filepath2 As String = dirString + "\" + exeName + "New.xml.txt"
                 Dim filepath3 As String = dirString + "\" + exeName + "New.pdb.txt"
                 DownloadFiles(xmlpath, filepath2)
