@@ -105,7 +105,6 @@ Partial Class Form3
         Me.txtKeyword.Name = "txtKeyword"
         Me.txtKeyword.Size = New System.Drawing.Size(129, 24)
         Me.txtKeyword.TabIndex = 6
-        Me.txtKeyword.Visible = False
         '
         'Label2
         '
@@ -117,7 +116,6 @@ Partial Class Form3
         Me.Label2.Size = New System.Drawing.Size(74, 18)
         Me.Label2.TabIndex = 7
         Me.Label2.Text = "Keyword :"
-        Me.Label2.Visible = False
         '
         'PictureBox1
         '

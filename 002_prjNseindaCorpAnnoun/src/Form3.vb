@@ -151,6 +151,7 @@ Public Class Form3
                     SendKeys.Send(searchPdfUrl)
                     SendKeys.Send("{ENTER}")
                     System.Threading.Thread.Sleep(1000)
+                    File.WriteAllText(pdffilePathName, searchPdfUrl)
                     ListBox1.Items.Add(searchPdfUrl)
                     If Not String.IsNullOrEmpty(txtSearchFF.Text) Then
                         SendKeys.Send("^f")
