@@ -30,7 +30,9 @@ Public Class DownloadTests
     <Fact>
     Public Sub ABuildOfAnotherSizeIsDownloadedAndPutInPlace()
         File.WriteAllText(Path.Combine(installDir, "UpdTest.exe"), "installed build")
-        File.WriteAllText(Path.Combine(serverDir, "UpdTest", "UpdTest.exe.txt"), "newer build on the server")
+        For Each ext In {"exe", "xml", "pdb"}
+            File.WriteAllText(Path.Combine(serverDir, "UpdTest", "UpdTest." & ext & ".txt"), "newer build on the server")
+        Next
         Assert.True(New Download.DownloadNewExe().Download("UpdTest"))
         Assert.Equal("newer build on the server", File.ReadAllText(Path.Combine(installDir, "UpdTest.exe")))
         Assert.Equal("installed build", File.ReadAllText(Path.Combine(installDir, "UpdTestOld.exe")))
@@ -42,6 +44,13 @@ Public Class DownloadTests
         File.WriteAllText(Path.Combine(serverDir, "UpdTest", "UpdTest.exe.txt"), "same size build")
         Assert.False(New Download.DownloadNewExe().Download("UpdTest"))
         Assert.Equal({"UpdTest.exe"}, Directory.GetFiles(installDir, "UpdTest*").Select(AddressOf Path.GetFileName))
+        Assert.Equal("installed build", File.ReadAllText(Path.Combine(installDir, "UpdTest.exe")))
+    End Sub
+
+    <Fact>
+    Public Sub AFailedDownloadLeavesTheInstalledBuildAlone()
+        File.WriteAllText(Path.Combine(installDir, "UpdTest.exe"), "installed build")
+        Assert.False(New Download.DownloadNewExe().Download("UpdTest"))
         Assert.Equal("installed build", File.ReadAllText(Path.Combine(installDir, "UpdTest.exe")))
     End Sub
 

@@ -84,7 +84,7 @@ Public Class DownloadNewExe
                 Using client As New WebClient()
                     client.Headers.Add("User-Agent", "Mozilla/4.0 (compatible; MSIE 8.0)")
                     ServicePointManager.SecurityProtocol = DirectCast((3072 Or 768 Or SecurityProtocolType.Tls), SecurityProtocolType)
-                    client.DownloadFileTaskAsync(New Uri(url), destinationPath)
+                    client.DownloadFileTaskAsync(New Uri(url), destinationPath).Wait()
                     While client.IsBusy
                     End While
                 End Using
@@ -96,7 +96,7 @@ Public Class DownloadNewExe
                 Using client As New WebClient()
                     client.Headers.Add("User-Agent", "Mozilla/4.0 (compatible; MSIE 8.0)")
                     ServicePointManager.SecurityProtocol = DirectCast((3072 Or 768 Or SecurityProtocolType.Tls), SecurityProtocolType)
-                    client.DownloadFileTaskAsync(New Uri(url), destinationPath)
+                    client.DownloadFileTaskAsync(New Uri(url), destinationPath).Wait()
                     While client.IsBusy
                     End While
                 End Using
