@@ -107,6 +107,7 @@ Public Class Form3
             Clipboard.SetText(nseapiurlstring)
             SendKeys.Send("^v")
             SendKeys.Send("{ENTER}")
+            System.Threading.Thread.Sleep(1000)
 
             'Copy JSon data to variable
             Clipboard.Clear()
