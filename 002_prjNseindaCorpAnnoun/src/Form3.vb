@@ -149,7 +149,10 @@ Public Class Form3
                 If searchPdfUrl.ToLower.Equals(lastOpenpdfPathName.ToLower) = False Then
                     SendKeys.Send("{TAB}")
                     SendKeys.Send("{TAB}")
-                    SendKeys.Send(searchPdfUrl)
+                    ' Pasted, not typed, as in the Firefox run: SendKeys reads + ^ % ~ ( ) { } as keys.
+                    Clipboard.Clear()
+                    Clipboard.SetText(searchPdfUrl)
+                    SendKeys.SendWait("^v")
                     SendKeys.Send("{ENTER}")
                     System.Threading.Thread.Sleep(1000)
                     File.WriteAllText(pdffilePathName, searchPdfUrl)
