@@ -212,7 +212,8 @@ Public Class Form3
             Timer1.Start()
             txtSearchFF.Enabled = False
         Catch ex As Exception
-
+            Timer1.Stop()
+            MsgBox(ex.Message)
         End Try
     End Sub
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
