@@ -32,17 +32,17 @@ Public Class DownloadNewExe
     Public Function Download(ByVal exeName As String) As Boolean
         Try
 
-            Dim dirString As String = Path.GetDirectoryName((System.Reflection.Assembly.GetExecutingAssembly().Location))
+            Dim dirString As String = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location)
             Dim filePath As String = dirString + "\" + exeName + "New.exe.txt"
             Dim updateServer As String = ConfigurationManager.AppSettings("UpdateServerUrl")
             Dim result = DownloadFiles(updateServer + exeName + "/" + exeName + ".exe.txt", filePath)
             If (result) Then
-                Dim xmlpath As String = updateServer + exeName + "/" + exeName + ".xml.txt"
-                Dim pdbpath As String = updateServer + exeName + "/" + exeName + ".pdb.txt"
-                Dim filepath2 As String = dirString + "\" + exeName + "New.xml.txt"
-                Dim filepath3 As String = dirString + "\" + exeName + "New.pdb.txt"
-                DownloadFiles(xmlpath, filepath2)
-                DownloadFiles(pdbpath, filepath3)
+                Dim xmlUrl As String = updateServer + exeName + "/" + exeName + ".xml.txt"
+                Dim pdbUrl As String = updateServer + exeName + "/" + exeName + ".pdb.txt"
+                Dim xmlFilePath As String = dirString + "\" + exeName + "New.xml.txt"
+                Dim pdbFilePath As String = dirString + "\" + exeName + "New.pdb.txt"
+                DownloadFiles(xmlUrl, xmlFilePath)
+                DownloadFiles(pdbUrl, pdbFilePath)
 
                 Thread.Sleep(3000)
                 If File.Exists(dirString + "/" + exeName + "Old.exe") Then
@@ -54,7 +54,7 @@ Public Class DownloadNewExe
                 If File.Exists(dirString + "/" + exeName + "Old.xml") Then
                     File.Delete(dirString + "\" + exeName + "Old.xml")
                 End If
-                Dim returnValue As Integer = Shell((dirString + "\autoupdate.bat"), vbHide, True)
+                Shell(dirString + "\autoupdate.bat", vbHide, True)
                 Return True
             Else
                 Return False
@@ -73,7 +73,7 @@ Public Class DownloadNewExe
 
         Try
 
-            Dim dirString As String = Path.GetDirectoryName((System.Reflection.Assembly.GetExecutingAssembly().Location))
+            Dim dirString As String = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location)
             Dim filepath = dirString + "\" + Path.GetFileName(url.Replace(".txt", ""))
             Dim fe As New IO.FileInfo(filepath)
             If fe.Name.ToUpper().Contains(".EXE") Then
@@ -83,19 +83,18 @@ Public Class DownloadNewExe
 
                 Using client As New WebClient()
                     client.Headers.Add("User-Agent", "Mozilla/4.0 (compatible; MSIE 8.0)")
-                    ServicePointManager.SecurityProtocol = DirectCast((3072 Or 768 Or SecurityProtocolType.Tls), SecurityProtocolType)
+                    ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12 Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls
                     client.DownloadFileTaskAsync(New Uri(url), destinationPath).Wait()
                     While client.IsBusy
                     End While
                 End Using
 
                 Dim di As New IO.FileInfo(destinationPath)
-                Dim original As New IO.FileInfo(fe.FullName)
-                If original.Length = di.Length Then IO.File.Delete(destinationPath) : Return False Else Return True
+                If fe.Length = di.Length Then IO.File.Delete(destinationPath) : Return False Else Return True
             Else
                 Using client As New WebClient()
                     client.Headers.Add("User-Agent", "Mozilla/4.0 (compatible; MSIE 8.0)")
-                    ServicePointManager.SecurityProtocol = DirectCast((3072 Or 768 Or SecurityProtocolType.Tls), SecurityProtocolType)
+                    ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12 Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls
                     client.DownloadFileTaskAsync(New Uri(url), destinationPath).Wait()
                     While client.IsBusy
                     End While
