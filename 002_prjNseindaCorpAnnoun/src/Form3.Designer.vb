@@ -39,12 +39,12 @@ Partial Class Form3
         Me.txtFF_ChromePath = New System.Windows.Forms.TextBox()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.txtSearchFF = New System.Windows.Forms.TextBox()
-        Me.NmSearchPopints = New System.Windows.Forms.NumericUpDown()
+        Me.NmSearchPoints = New System.Windows.Forms.NumericUpDown()
         Me.Label4 = New System.Windows.Forms.Label()
         CType(Me.NumericSecs, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.GroupBox1.SuspendLayout()
-        CType(Me.NmSearchPopints, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.NmSearchPoints, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
         'Timer1
@@ -205,15 +205,15 @@ Partial Class Form3
         Me.txtSearchFF.Size = New System.Drawing.Size(172, 24)
         Me.txtSearchFF.TabIndex = 12
         '
-        'NmSearchPopints
+        'NmSearchPoints
         '
-        Me.NmSearchPopints.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
-        Me.NmSearchPopints.Font = New System.Drawing.Font("Microsoft Sans Serif", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.NmSearchPopints.Location = New System.Drawing.Point(465, 598)
-        Me.NmSearchPopints.Name = "NmSearchPopints"
-        Me.NmSearchPopints.Size = New System.Drawing.Size(55, 24)
-        Me.NmSearchPopints.TabIndex = 14
-        Me.NmSearchPopints.Value = New Decimal(New Integer() {15, 0, 0, 0})
+        Me.NmSearchPoints.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.NmSearchPoints.Font = New System.Drawing.Font("Microsoft Sans Serif", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.NmSearchPoints.Location = New System.Drawing.Point(465, 598)
+        Me.NmSearchPoints.Name = "NmSearchPoints"
+        Me.NmSearchPoints.Size = New System.Drawing.Size(55, 24)
+        Me.NmSearchPoints.TabIndex = 14
+        Me.NmSearchPoints.Value = New Decimal(New Integer() {15, 0, 0, 0})
         '
         'Label4
         '
@@ -233,7 +233,7 @@ Partial Class Form3
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackgroundImageLayout = System.Windows.Forms.ImageLayout.None
         Me.ClientSize = New System.Drawing.Size(893, 635)
-        Me.Controls.Add(Me.NmSearchPopints)
+        Me.Controls.Add(Me.NmSearchPoints)
         Me.Controls.Add(Me.Label3)
         Me.Controls.Add(Me.txtSearchFF)
         Me.Controls.Add(Me.txtFF_ChromePath)
@@ -255,7 +255,7 @@ Partial Class Form3
         CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).EndInit()
         Me.GroupBox1.ResumeLayout(False)
         Me.GroupBox1.PerformLayout()
-        CType(Me.NmSearchPopints, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.NmSearchPoints, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
@@ -275,6 +275,6 @@ Partial Class Form3
     Friend WithEvents txtFF_ChromePath As System.Windows.Forms.TextBox
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents txtSearchFF As System.Windows.Forms.TextBox
-    Friend WithEvents NmSearchPopints As Windows.Forms.NumericUpDown
+    Friend WithEvents NmSearchPoints As Windows.Forms.NumericUpDown
     Friend WithEvents Label4 As Windows.Forms.Label
 End Class

@@ -33,7 +33,7 @@ Public Class Form3
             Dim jsDataArr As String()
             ' The number of TABs that move focus to where ".pdf" is typed depends on the page
             ' layout. The default is 15.
-            For m = 1 To NmSearchPopints.Value
+            For m = 1 To NmSearchPoints.Value
                 SendKeys.Send("{TAB}")
             Next
             SendKeys.Send(".pdf")
@@ -47,15 +47,15 @@ Public Class Form3
             SendKeys.SendWait("^{HOME}")
             SendKeys.SendWait("^+{END}")
             SendKeys.SendWait("^c")
-            Dim pdfnotfound As String = Clipboard.GetText
+            Dim copiedText As String = Clipboard.GetText
 
             jsDataArr = Split(Clipboard.GetText, vbCrLf)
             ' Copied text containing "Resource" counts as no data, and Alt+F4 closes the browser
             ' window.
-            If pdfnotfound.Contains("Resource") Then
+            If copiedText.Contains("Resource") Then
                 SendKeys.Send("%{F4}")
             Else
-                Dim pdfurlString As String = jsDataArr(2).Split(vbTab).GetValue(1).ToString
+                Dim pdfurlString As String = jsDataArr(2).Split(vbTab)(1)
                 ' Strips the surrounding quotes: "x.pdf" with the quotes is 7 chars, and
                 ' Substring(1, 5) gives x.pdf.
                 pdfurlString = pdfurlString.Substring(1, pdfurlString.Length - 2)
@@ -128,13 +128,10 @@ Public Class Form3
                 If arrjdata.Length <= 1 Then
                     SendKeys.Send("%{F4}")
                 Else
-                    If Not String.IsNullOrEmpty(txtKeyword.Text) Then
-                        Dim keywd As String = txtKeyword.Text.ToLower.Trim
-                    End If
                     For Index = 0 To arrjdata.Length - 1
                         ' Takes the fourth comma field, then the fourth quote-separated piece:
                         ' "k":"v" splits into "", k, :, v, "".
-                        searchPdfUrl = arrjdata(Index).Split(",")(3).Split(""""c)(3).ToString 'Link(Pdf portion)
+                        searchPdfUrl = arrjdata(Index).Split(",")(3).Split(""""c)(3) 'Link(Pdf portion)
                         ' An empty keyword matches every URL. The extension test is
                         ' case-sensitive, and the first match wins.
                         If searchPdfUrl.ToLower.Contains(txtKeyword.Text.ToLower.Trim) AndAlso Path.GetExtension(searchPdfUrl).Equals(".pdf") Then
@@ -208,7 +205,7 @@ Public Class Form3
             End If
             Timer1.Enabled = True
             ' Seconds become milliseconds, so 3 gives 3000. Interval rejects 0.
-            Timer1.Interval = CInt((NumericSecs.Value * 1000))
+            Timer1.Interval = CInt(NumericSecs.Value * 1000)
             Timer1.Start()
             txtSearchFF.Enabled = False
         Catch ex As Exception
