@@ -75,8 +75,6 @@ Module RegistrationMod
     Public Sub SendEmailToEltevia(ByVal MemberCode As String, ByVal SerialNo As String)
         Dim smtp As New SmtpClient
         Try
-            Dim mailSettings As New SmtpSection
-
             With smtp
                 .Credentials = New System.Net.NetworkCredential("YOUR_SMTP_USER", "YOUR_SMTP_PASSWORD")
                 .Port = 587

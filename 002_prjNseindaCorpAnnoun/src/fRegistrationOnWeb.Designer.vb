@@ -31,7 +31,7 @@ Partial Class fRegistrationOnWeb
         Me.Label3 = New System.Windows.Forms.Label()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.btnRegister = New System.Windows.Forms.Button()
-        Me.lblStatsu = New System.Windows.Forms.Label()
+        Me.lblStatus = New System.Windows.Forms.Label()
         Me.txtSerialNo = New System.Windows.Forms.TextBox()
         Me.PictureBox1 = New System.Windows.Forms.PictureBox()
         CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -112,15 +112,15 @@ Partial Class fRegistrationOnWeb
         Me.btnRegister.Text = "Register"
         Me.btnRegister.UseVisualStyleBackColor = True
         '
-        'lblStatsu
+        'lblStatus
         '
-        Me.lblStatsu.AutoSize = True
-        Me.lblStatsu.ForeColor = System.Drawing.Color.Blue
-        Me.lblStatsu.Location = New System.Drawing.Point(233, 278)
-        Me.lblStatsu.Name = "lblStatsu"
-        Me.lblStatsu.Size = New System.Drawing.Size(62, 14)
-        Me.lblStatsu.TabIndex = 6
-        Me.lblStatsu.Text = "lblStatsu"
+        Me.lblStatus.AutoSize = True
+        Me.lblStatus.ForeColor = System.Drawing.Color.Blue
+        Me.lblStatus.Location = New System.Drawing.Point(233, 278)
+        Me.lblStatus.Name = "lblStatus"
+        Me.lblStatus.Size = New System.Drawing.Size(62, 14)
+        Me.lblStatus.TabIndex = 6
+        Me.lblStatus.Text = "lblStatus"
         '
         'txtSerialNo
         '
@@ -149,7 +149,7 @@ Partial Class fRegistrationOnWeb
         Me.ClientSize = New System.Drawing.Size(424, 311)
         Me.Controls.Add(Me.PictureBox1)
         Me.Controls.Add(Me.txtSerialNo)
-        Me.Controls.Add(Me.lblStatsu)
+        Me.Controls.Add(Me.lblStatus)
         Me.Controls.Add(Me.btnRegister)
         Me.Controls.Add(Me.Label4)
         Me.Controls.Add(Me.txtContactName)
@@ -177,7 +177,7 @@ Partial Class fRegistrationOnWeb
     Friend WithEvents Label3 As Label
     Friend WithEvents Label4 As Label
     Friend WithEvents btnRegister As Button
-    Friend WithEvents lblStatsu As Label
+    Friend WithEvents lblStatus As Label
     Friend WithEvents txtSerialNo As TextBox
     Friend WithEvents PictureBox1 As PictureBox
 End Class
